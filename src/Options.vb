@@ -26,7 +26,7 @@ Public Class Options
 
                     If txtDataTarget.Text.Trim <> "" Then
 
-                        Dim Crypt As New TomsCrypt.TomsCrypt
+                        Dim Crypt As New LanroraCrypt.LanroraCrypt
 
                         ' Memory is updated before the registry. If a SaveSetting call throws,
                         ' Settings already holds the new values and ConfigChanged is True.
@@ -42,7 +42,7 @@ Public Class Options
                         SaveSetting(Application.ProductName, "Settings", "License", txtLicense.Text.Trim)
                         ' Only the password is encrypted. The other three are stored as typed,
                         ' trimmed.
-                        SaveSetting(Application.ProductName, "Settings", "Password", Crypt.TomsEnCrypt(txtPWD.Text.Trim))
+                        SaveSetting(Application.ProductName, "Settings", "Password", Crypt.LanroraEnCrypt(txtPWD.Text.Trim))
 
                         Crypt = Nothing
                         Me.Close()
