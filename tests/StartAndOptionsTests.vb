@@ -1,0 +1,79 @@
+Public Class StartAndOptionsTests
+    Implements IDisposable
+
+    Public Sub New()
+        Dialogs.ClearSettings()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            oForm.Dispose()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Options_Save_IsReadBackByStart_WithThePasswordEncrypted()
+        Dim oOptions As New Options()
+        oOptions.Show()
+        oOptions.txtCompany.Text = " Acme "
+        oOptions.txtLicense.Text = "LIC-1"
+        oOptions.txtPWD.Text = "secret"
+        oOptions.txtDataTarget.Text = "http://127.0.0.1:1/ChangePharmacy.asmx"
+        oOptions.ButtonSave.PerformClick()
+        Assert.False(oOptions.Visible)
+
+        Dim sStored As String = GetSetting(Dialogs.Product, "Settings", "Password", "")
+        Assert.NotEqual("secret", sStored)
+        Assert.Equal("secret", New LanroraCrypt.LanroraCrypt().LanroraDeCrypt(sStored))
+
+        Settings.Company = "" : Settings.DataTarget = "" : Settings.License = "" : Settings.Password = ""
+        SaveSetting(Dialogs.Product, "Settings", "Version", "7.1")
+        Using oDialogs As New Dialogs()
+            Call New ControlPanel().Show()
+        End Using
+        Assert.Equal("Acme", Settings.Company)
+        Assert.Equal("LIC-1", Settings.License)
+        Assert.Equal("secret", Settings.Password)
+        Assert.Equal("http://127.0.0.1:1/ChangePharmacy.asmx", Settings.DataTarget)
+        Assert.Equal("7.1", Settings.Version)
+    End Sub
+
+    <Fact>
+    Public Sub Options_Save_WarnsOfTheFirstBlankFieldInOrder_AndSavesNothing()
+        Dim oOptions As New Options()
+        oOptions.Show()
+        oOptions.txtCompany.Text = "   "
+        oOptions.txtLicense.Text = ""
+        oOptions.txtPWD.Text = ""
+        oOptions.txtDataTarget.Text = " "
+        Dim arrSteps() As Tuple(Of TextBox, String, String) = {
+            Tuple.Create(oOptions.txtCompany, "Acme", "You must first enter your company's name!"),
+            Tuple.Create(oOptions.txtLicense, "LIC-1", "You must first enter your company's license for PrinoVex!"),
+            Tuple.Create(oOptions.txtPWD, "secret", "You must first enter your company's password for PrinoVex!"),
+            Tuple.Create(oOptions.txtDataTarget, "http://127.0.0.1:1/", "You must first enter your company's website address!")}
+        For Each oStep In arrSteps
+            Using oDialogs As New Dialogs()
+                oOptions.ButtonSave.PerformClick()
+                Assert.Equal({oStep.Item3}, oDialogs.Seen)
+            End Using
+            Assert.True(oOptions.Visible)
+            Assert.Same(oStep.Item1, oOptions.ActiveControl)
+            oStep.Item1.Text = oStep.Item2
+        Next
+        Assert.Equal("", GetSetting(Dialogs.Product, "Settings", "CompanyName", ""))
+        Assert.Equal("", Settings.Company)
+    End Sub
+
+    <Fact>
+    Public Sub Start_WithEmptyLicenceSettings_ShowsItsMessageThenOptions()
+        Dim oPanel As New ControlPanel()
+        Using oDialogs As New Dialogs()
+            oPanel.Show()
+            Assert.Equal({"Your License and/or Password settings are empty!", "Options"}, oDialogs.Seen)
+        End Using
+        Assert.Equal("http://www.sitename.com/Services/ChangePharmacy.asmx", Settings.DataTarget)
+        Assert.False(oPanel.txtOrderID.Enabled)
+        Assert.False(oPanel.btnFindOrder.Enabled)
+    End Sub
+
+End Class
