@@ -11,14 +11,19 @@ Public Class StartAndOptionsTests
         Next
     End Sub
 
-    <Fact>
-    Public Sub Options_Save_IsReadBackByStart_WithThePasswordEncrypted()
+    Private Shared Function ShowOptions(ByVal sCompany As String, ByVal sLicense As String, ByVal sPassword As String, ByVal sDataTarget As String) As Options
         Dim oOptions As New Options()
         oOptions.Show()
-        oOptions.txtCompany.Text = " Acme "
-        oOptions.txtLicense.Text = "LIC-1"
-        oOptions.txtPWD.Text = "secret"
-        oOptions.txtDataTarget.Text = "http://127.0.0.1:1/ChangePharmacy.asmx"
+        oOptions.txtCompany.Text = sCompany
+        oOptions.txtLicense.Text = sLicense
+        oOptions.txtPWD.Text = sPassword
+        oOptions.txtDataTarget.Text = sDataTarget
+        Return oOptions
+    End Function
+
+    <Fact>
+    Public Sub Options_Save_IsReadBackByStart_WithThePasswordEncrypted()
+        Dim oOptions As Options = ShowOptions(" Acme ", "LIC-1", "secret", "http://127.0.0.1:1/ChangePharmacy.asmx")
         oOptions.ButtonSave.PerformClick()
         Assert.False(oOptions.Visible)
 
@@ -40,12 +45,7 @@ Public Class StartAndOptionsTests
 
     <Fact>
     Public Sub Options_Save_WarnsOfTheFirstBlankFieldInOrder_AndSavesNothing()
-        Dim oOptions As New Options()
-        oOptions.Show()
-        oOptions.txtCompany.Text = "   "
-        oOptions.txtLicense.Text = ""
-        oOptions.txtPWD.Text = ""
-        oOptions.txtDataTarget.Text = " "
+        Dim oOptions As Options = ShowOptions("   ", "", "", " ")
         Dim arrSteps() As Tuple(Of TextBox, String, String) = {
             Tuple.Create(oOptions.txtCompany, "Acme", "You must first enter your company's name!"),
             Tuple.Create(oOptions.txtLicense, "LIC-1", "You must first enter your company's license for PrinoVex!"),
