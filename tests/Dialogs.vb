@@ -11,24 +11,20 @@ Friend NotInheritable Class Dialogs
 
     ''' <summary>The text of each message box answered, in order; an Options dialog counts as "Options".</summary>
     Public ReadOnly Seen As New List(Of String)
-    Private ReadOnly m_fAnswer As Func(Of Form, String, DialogResult)
     Private ReadOnly m_oHandled As New HashSet(Of Form)
     Private WithEvents m_oTimer As New Timer With {.Interval = 50}
 
-    ''' <summary>Without an answer, every message box gets No and every Options dialog Cancel.</summary>
-    Public Sub New(Optional ByVal fAnswer As Func(Of Form, String, DialogResult) = Nothing)
-        m_fAnswer = If(fAnswer, Function(f, s) If(TypeOf f Is Options, DialogResult.Cancel, DialogResult.No))
+    ''' <summary>Every message box gets No, and every Options dialog Cancel.</summary>
+    Public Sub New()
         m_oTimer.Start()
     End Sub
 
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs) Handles m_oTimer.Tick
         For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not oForm.Modal OrElse Not m_oHandled.Add(oForm) Then Continue For
-            Dim oText As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-            Dim sText As String = If(oText Is Nothing, oForm.Name, CStr(oText.GetValue(oForm)))
-            Seen.Add(sText)
-            Dim nResult As DialogResult = m_fAnswer(oForm, sText)
-            If nResult <> DialogResult.None Then oForm.DialogResult = nResult
+            Dim oTextField As FieldInfo = oForm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Seen.Add(If(oTextField Is Nothing, oForm.Name, CStr(oTextField.GetValue(oForm))))
+            oForm.DialogResult = If(TypeOf oForm Is Options, DialogResult.Cancel, DialogResult.No)
         Next
     End Sub
 
