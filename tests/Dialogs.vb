@@ -43,3 +43,19 @@ Friend NotInheritable Class Dialogs
     End Sub
 
 End Class
+
+''' <summary>Each test starts with no settings, as on a first start, and closes the forms it opened.</summary>
+Public MustInherit Class FormTests
+    Implements IDisposable
+
+    Protected Sub New()
+        Dialogs.ClearSettings()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
+            oForm.Dispose()
+        Next
+    End Sub
+
+End Class

@@ -1,15 +1,5 @@
 Public Class StartAndOptionsTests
-    Implements IDisposable
-
-    Public Sub New()
-        Dialogs.ClearSettings()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each oForm As Form In Application.OpenForms.Cast(Of Form).ToList()
-            oForm.Dispose()
-        Next
-    End Sub
+    Inherits FormTests
 
     Private Shared Function ShowOptions(ByVal sCompany As String, ByVal sLicense As String, ByVal sPassword As String, ByVal sDataTarget As String) As Options
         Dim oOptions As New Options()
