@@ -285,6 +285,8 @@ Public Class ControlPanel
         'When you select the cboPharmacyID
         'Get the PharmacyID
         m_sPharmacyName = CStr(cboPharmacyID.SelectedItem)
+        ' No selection (-1), as when the list is cleared, has no PharmacyID.
+        If cboPharmacyID.SelectedIndex = -1 Then Exit Sub
         ' The selected index in cboPharmacyID is also the index into mArrPharmacyID.
         m_nPharmacyID = CInt(mArrPharmacyID.Item(cboPharmacyID.SelectedIndex))
 

@@ -99,6 +99,9 @@ Public Class ServiceJobsTests
         Assert.True(oPanel.btnChangePharmacy.Enabled)
         oPanel.cboPharmacyID.SelectedIndex = 1
         Assert.False(oPanel.btnChangePharmacy.Enabled)
+        ' No selection, as clearing the list gives, has no pharmacy to read.
+        oPanel.cboPharmacyID.SelectedIndex = -1
+        Assert.False(oPanel.btnChangePharmacy.Enabled)
     End Sub
 
     <Fact>
