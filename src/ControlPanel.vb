@@ -261,6 +261,8 @@ Public Class ControlPanel
                 oChangePharmacy = New Change_Pharmacy.ChangePharmacy.ChangePharmacy
                 m_nOldPharmacyID = oChangePharmacy.GetPharmacyID(CInt(txtOrderID.Text.Trim()))
             Catch ex As Exception
+                ' A failed lookup must not leave the previous order's pharmacy.
+                m_nOldPharmacyID = 0
             Finally
                 oChangePharmacy = Nothing
             End Try
